@@ -162,11 +162,9 @@ Public Class PortControl
 
     Public Property PortName() As String
         Get
-            ' Mid is 1-based and IndexOf is 0-based, so the +1 turns the index into a Mid start.
-            ' For example, "\\.\COM3" has "COM" at index 4, Mid starts at 5 and gives "COM3". A
-            ' bare "COM1" gives index 0, so the whole name is returned. A DeviceName without "COM"
-            ' gives a start of 0, which makes Mid throw.
-            Return Mid(SerialPort.DeviceName, SerialPort.DeviceName.IndexOf("COM") + 1)
+            ' The name given to the setter: the device name less the "\\.\" prefix. For example,
+            ' "\\.\COM3" gives "COM3" and "/dev/ttyS1" stays as it is.
+            Return SerialPort.DeviceName.Replace("\\.\", "")
         End Get
         Set(ByVal value As String)
             ' The "\\.\" device-namespace prefix lets Windows open port names above COM9.
