@@ -965,6 +965,33 @@ Public Class MainForm
         Me.ResumeLayout()
     End Sub
 
+    Private Sub ShowForm_GraphicMode()
+        ' Acts only from the framed layout, the mirror of ShowForm_NormalMode.
+        If Me.FormBorderStyle = FormBorderStyle.None Then Exit Sub
+
+        ' Screen place of the meter before the bars and border go, so the form can be moved to keep
+        ' the meter where it was on screen.
+        Dim MeterLocationOld As Point = Me.MeterPictureBox.PointToScreen(Point.Empty)
+
+        Me.SuspendLayout()
+
+        'ToolBar controls
+        Me.MenuStrip1.Visible = False
+        Me.ToolStrip1.Visible = False
+        Me.TopStatusStrip.Visible = False
+        Me.BottomStatusStrip.Visible = False
+
+        ' The form's own color shows through, so only the meter is seen.
+        Me.FormBorderStyle = FormBorderStyle.None
+        Me.TransparencyKey = Me.BackColor
+
+        Me.ResumeLayout()
+
+        Dim MeterLocationNew As Point = Me.MeterPictureBox.PointToScreen(Point.Empty)
+        GraphicFormLocationOffset = New Point(MeterLocationOld.X - MeterLocationNew.X, MeterLocationOld.Y - MeterLocationNew.Y)
+        Me.Location = New Point(Me.Location.X + GraphicFormLocationOffset.X, Me.Location.Y + GraphicFormLocationOffset.Y)
+    End Sub
+
     Private Sub MeterPictureBox_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MeterPictureBox.MouseEnter
         If GraphicModeToolStripMenuItem.Checked Then ShowForm_GraphicMode()
     End Sub
@@ -1178,5 +1205,96 @@ Public Class MainForm
 
             g_Meter.SendCMD_SendKeyStatus(Me.MeterKeyMap Or Me.MeterComplexKeyMap)
         End Sub
+    End Class
+    ''' <summary>
+    ''' The meter's LCD, drawn on a fresh copy of the reference image each time LcdData is set. Each data
+    ''' bit (byte, bit) is one LCD item: its ON image when set, its OFF image (all TransparentCOLOR_LCD,
+    ''' so nothing shows) when clear.
+    ''' </summary>
+    Private Class LCD
+        Private Const DataLength As Integer = 11
+
+        Private Class LCD_ITEM
+            Public ImageON As Bitmap
+            Public ImageOFF As Bitmap
+            Public Location As Point
+
+            Public Sub New(ByVal objImageON As Bitmap, ByVal objImageOFF As Bitmap, ByVal X As Integer, ByVal Y As Integer)
+                ImageON = objImageON
+                ImageOFF = objImageOFF
+                ImageOFF.MakeTransparent(TransparentCOLOR_LCD)
+                Location = New Point(X, Y)
+            End Sub
+        End Class
+
+        Private Shared Items(,) As LCD_ITEM
+
+        Private PictureBox As PictureBox
+        Private ReferenceImage As Bitmap
+        Private _LcdData(DataLength - 1) As Byte
+
+        Public Sub New(ByVal objPictureBox As PictureBox, ByVal objReferenceImage As Bitmap)
+            PictureBox = objPictureBox
+            ReferenceImage = objReferenceImage
+            If Items Is Nothing Then Items = NewItems()
+            ClearLCD()
+        End Sub
+
+        ''' <summary>
+        ''' Bytes 0-3 are the large digits and 4-7 the small ones, left to right: bits 0-6 are segments
+        ''' A-G and bit 7 the point after the digit (byte 5 bit 7 is the colon). Bytes 8-10 are the
+        ''' symbols.
+        ''' </summary>
+        Private Shared Function NewItems() As LCD_ITEM(,)
+            Dim NewItem(DataLength - 1, 7) As LCD_ITEM
+            Dim R = My.Resources.ResourceManager
+            Dim Segment() As String = {"A", "B", "C", "D", "E", "F", "G"}
+            Dim SegmentX() As Integer = {4, 24, 24, 4, 0, 0, 4}
+            Dim SegmentY() As Integer = {0, 4, 28, 48, 28, 4, 24}
+            For Digit As Integer = 0 To 3
+                For Bit As Integer = 0 To 6
+                    NewItem(Digit, Bit) = New LCD_ITEM(R.GetObject("L_7SEG_" & Segment(Bit) & "_ON"), R.GetObject("L_7SEG_" & Segment(Bit) & "_OFF"), 50 + 38 * Digit + SegmentX(Bit), 110 + SegmentY(Bit))
+                    NewItem(Digit + 4, Bit) = New LCD_ITEM(R.GetObject("S_7SEG_" & Segment(Bit) & "_ON"), R.GetObject("S_7SEG_" & Segment(Bit) & "_OFF"), 110 + 22 * Digit + SegmentX(Bit) \ 2, 190 + SegmentY(Bit) \ 2)
+                Next
+                NewItem(Digit, 7) = New LCD_ITEM(My.Resources.POINT_ON, My.Resources.POINT_OFF, 50 + 38 * Digit + 30, 158)
+                NewItem(Digit + 4, 7) = New LCD_ITEM(My.Resources.POINT_ON, My.Resources.POINT_OFF, 110 + 22 * Digit + 15, 212)
+            Next
+            NewItem(5, 7) = New LCD_ITEM(My.Resources.COLON_ON, My.Resources.COLON_OFF, 110 + 22 + 15, 196)
+
+            Dim Symbol() As String = {"Celsius", "Fahrenheit", "RH", "WET", "DEW", "HOLD", "MAX", "MIN", _
+                                      "REC", "MEM", "REL", "SET", "ALARM", "HIGH", "LOW", "BATTERY", _
+                                      "AutoOFF", "HM", "MD", "SEC", "S1", "S2"}
+            For Index As Integer = 0 To Symbol.Length - 1
+                NewItem(8 + Index \ 8, Index Mod 8) = New LCD_ITEM(R.GetObject(Symbol(Index) & "_ON"), R.GetObject(Symbol(Index) & "_OFF"), 36 + 28 * (Index Mod 6), 44 + 14 * (Index \ 6))
+            Next
+            Return NewItem
+        End Function
+
+        Public Sub ClearLCD()
+            LcdData = New Byte(DataLength - 1) {}
+        End Sub
+
+        Public Property LcdData() As Byte()
+            Get
+                Return _LcdData
+            End Get
+            Set(ByVal value As Byte())
+                _LcdData = value
+                Dim Image As New Bitmap(ReferenceImage)
+                Using G As Graphics = Graphics.FromImage(Image)
+                    For Index As Integer = 0 To Math.Min(value.Length, DataLength) - 1
+                        For Bit As Integer = 0 To 7
+                            Dim Item As LCD_ITEM = Items(Index, Bit)
+                            If Item IsNot Nothing Then
+                                G.DrawImage(If(BitValue(value(Index), Bit) = 1, Item.ImageON, Item.ImageOFF), Item.Location)
+                            End If
+                        Next
+                    Next
+                End Using
+                Dim OldImage As Image = PictureBox.Image
+                PictureBox.Image = Image
+                If OldImage IsNot Nothing Then OldImage.Dispose()
+            End Set
+        End Property
     End Class
 End Class

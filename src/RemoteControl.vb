@@ -99,7 +99,8 @@ Module RemoteControl
             ConnectedMeter.ClearCommunicationBuffer()
             ConnectedMeter_AddHandlers()
 
-            Index = 0
+            ' NextPort adds 1 before use, so -1 makes the first port the first one tried.
+            Index = -1
             NextPort(bytPortName)
         End Sub
 
