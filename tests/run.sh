@@ -12,4 +12,4 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 export MONO_IOMAP=all
 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
-  tests/TM184.Tests/bin/Debug/net48/TM184.Tests.dll -parallel none "$@"
+  tests/TM184.Tests/bin/Debug/net48/TM184.Tests.dll -parallel none -noshadow "$@"

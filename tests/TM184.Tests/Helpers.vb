@@ -33,6 +33,27 @@ Module Helpers
         Proc.WaitForExit(5000)
     End Sub
 
+    ''' <summary>The meter stand-in behind a pty at Link, with its memory and capacity.</summary>
+    Public Function StartStandIn(ByVal Link As String, Optional ByVal Readings As Integer = 5, Optional ByVal Capacity As Integer = 20) As Process
+        Dim Folder As String = IO.Path.GetDirectoryName(GetType(Helpers).Assembly.Location)
+        Do Until IO.Directory.Exists(IO.Path.Combine(Folder, "stubs"))
+            Folder = IO.Path.GetDirectoryName(Folder)
+        Loop
+        Dim Exe As String = IO.Path.Combine(Folder, "stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe")
+        Return StartProcess("socat", String.Format("PTY,raw,echo=0,link={0} ""EXEC:mono {1} {2} {3}""", Link, Exe, Readings, Capacity), Link)
+    End Function
+
+    ''' <summary>A Meter on Link with short timeouts, its port open.</summary>
+    Public Function OpenMeter(ByVal Link As String) As TM_184.Meter
+        Dim Meter As New TM_184.Meter(Link, 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Eight, Winsoft.ComPort.StopBits.One, 300, 20, 100)
+        Assert.True(Meter.Port.OpenPort())
+        Return Meter
+    End Function
+
+    Public Function NewLink() As String
+        Return "/tmp/tm184-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
     Public Function SocatPair(ByVal A As String, ByVal B As String) As Process
         Return StartProcess("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", A, B), A, B)
     End Function
