@@ -17,9 +17,12 @@ Module Helpers
     End Sub
 
     ''' <summary>Starts a program and waits until each path in WaitPaths exists.</summary>
-    Public Function StartProcess(ByVal FileName As String, ByVal Arguments As String, ByVal ParamArray WaitPaths() As String) As Process
+    Public Function StartProcess(ByVal FileName As String, ByVal Arguments As String, ByVal ErrorLines As List(Of String), ByVal ParamArray WaitPaths() As String) As Process
         Dim Info As New ProcessStartInfo(FileName, Arguments) With {.UseShellExecute = False, .RedirectStandardError = True}
         Dim Proc As Process = Process.Start(Info)
+        AddHandler Proc.ErrorDataReceived, Sub(s, e)
+                                               If ErrorLines IsNot Nothing AndAlso e.Data IsNot Nothing Then SyncLock ErrorLines : ErrorLines.Add(e.Data) : End SyncLock
+                                           End Sub
         Proc.BeginErrorReadLine()
         For Each Path As String In WaitPaths
             If Not WaitFor(Function() IO.File.Exists(Path), 10000) Then Throw New TimeoutException(Path)
@@ -29,18 +32,19 @@ Module Helpers
 
     Public Sub StopProcess(ByVal Proc As Process)
         If Proc Is Nothing OrElse Proc.HasExited Then Exit Sub
-        Proc.Kill()
-        Proc.WaitForExit(5000)
+        ' SIGTERM lets socat remove its link, as a device that goes away takes its name along.
+        Process.Start("kill", Proc.Id.ToString()).WaitForExit()
+        If Not Proc.WaitForExit(5000) Then Proc.Kill()
     End Sub
 
     ''' <summary>The meter stand-in behind a pty at Link, with its memory and capacity.</summary>
-    Public Function StartStandIn(ByVal Link As String, Optional ByVal Readings As Integer = 5, Optional ByVal Capacity As Integer = 20) As Process
+    Public Function StartStandIn(ByVal Link As String, Optional ByVal Readings As Integer = 5, Optional ByVal Capacity As Integer = 20, Optional ByVal Commands As List(Of String) = Nothing) As Process
         Dim Folder As String = IO.Path.GetDirectoryName(GetType(Helpers).Assembly.Location)
         Do Until IO.Directory.Exists(IO.Path.Combine(Folder, "stubs"))
             Folder = IO.Path.GetDirectoryName(Folder)
         Loop
         Dim Exe As String = IO.Path.Combine(Folder, "stubs/MeterStandIn/bin/Debug/net48/MeterStandIn.exe")
-        Return StartProcess("socat", String.Format("PTY,raw,echo=0,link={0} ""EXEC:mono {1} {2} {3}""", Link, Exe, Readings, Capacity), Link)
+        Return StartProcess("socat", String.Format("PTY,raw,echo=0,link={0} ""EXEC:mono {1} {2} {3}""", Link, Exe, Readings, Capacity), Commands, Link)
     End Function
 
     ''' <summary>A Meter on Link with short timeouts, its port open.</summary>
@@ -55,7 +59,42 @@ Module Helpers
     End Function
 
     Public Function SocatPair(ByVal A As String, ByVal B As String) As Process
-        Return StartProcess("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", A, B), A, B)
+        Return StartProcess("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", A, B), Nothing, A, B)
     End Function
 
 End Module
+
+''' <summary>
+''' The program as Main starts it: a MainForm shown and scanning the ports, and the meter stand-in
+''' behind a pty at a /dev/ttyS link (Mono lists those as serial ports), found and Online.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public ReadOnly Link As String = "/dev/ttyS" & New Random().Next(40, 99)
+    Public ReadOnly Commands As New List(Of String)
+    Public StandIn As Process
+    Public ReadOnly Form As New TM_184.MainForm
+
+    Public Sub New(Optional ByVal Readings As Integer = 5, Optional ByVal Capacity As Integer = 20)
+        TM_184.PortControl.IsClosingAll = False
+        StandIn = StartStandIn(Link, Readings, Capacity, Commands)
+        Form.Show()
+        Form.StartAutoPort()
+        Assert.True(WaitFor(Function() TM_184.g_Meter.IsOnline() AndAlso Form.PortStatusToolStripStatusLabel.Text = Link AndAlso _
+                                       Form.MeterIdToolStripStatusLabel.Text <> New String("-"c, 9) AndAlso Form.SensorIdToolStripStatusLabel.Text <> New String("-"c, 9), 15000))
+    End Sub
+
+    Public Function CommandsSent(ByVal Command As String) As List(Of String)
+        SyncLock Commands
+            Return Commands.Where(Function(Line) Line.StartsWith("cmd " & Command)).ToList()
+        End SyncLock
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form.Close()
+        StopProcess(StandIn)
+        Application.DoEvents()
+        TM_184.PortControl.IsClosingAll = False
+    End Sub
+End Class
