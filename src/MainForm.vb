@@ -800,6 +800,7 @@ Public Class MainForm
         AddHandler OpenFile.ReadError, AddressOf OpenFile_ReadError
         AddHandler OpenFile.DataError, AddressOf OpenFile_DataError
         AddHandler OpenFile.ListError, AddressOf OpenFile_ListError
+        AddHandler OpenFile.EmptyFile, AddressOf OpenFile_EmptyFile
     End Sub
 
     Private Sub OpenFile_RemoveHandlers()
@@ -809,6 +810,7 @@ Public Class MainForm
         RemoveHandler OpenFile.ReadError, AddressOf OpenFile_ReadError
         RemoveHandler OpenFile.DataError, AddressOf OpenFile_DataError
         RemoveHandler OpenFile.ListError, AddressOf OpenFile_ListError
+        RemoveHandler OpenFile.EmptyFile, AddressOf OpenFile_EmptyFile
     End Sub
 
     Private Sub OpenFile_Start(ByVal objOpenFile As OPEN_FILE)
@@ -842,6 +844,10 @@ Public Class MainForm
 
     Private Sub OpenFile_DataError(ByVal objOpenFile As OPEN_FILE, ByVal FileName As String)
         MsgBox("Unable to open file : " & System.IO.Path.GetFileName(FileName) & vbNewLine & "The file include some invalid data or the file has been damaged.", MsgBoxStyle.Critical, "Open")
+    End Sub
+
+    Private Sub OpenFile_EmptyFile(ByVal objOpenFile As OPEN_FILE, ByVal FileName As String)
+        MsgBox("Unable to open file : " & System.IO.Path.GetFileName(FileName) & vbNewLine & "The file has no data.", MsgBoxStyle.Critical, "Open")
     End Sub
 
     Private Sub OpenFile_ListError(ByVal objOpenFile As OPEN_FILE, ByVal ex As System.Exception)

@@ -825,8 +825,10 @@ Format_Error:
         Public Event ReadError(ByVal sender As UPLOAD, ByVal FileName As String, ByVal ex As Exception)
         Public Event DataError(ByVal sender As UPLOAD, ByVal FileName As String)
         Private Sub ReadFile_Complete(ByVal objReadFile As READ_FILE, ByVal objThmData As List(Of Meter.THM_DATA), ByVal Cancel As Boolean)
-            ' A cancelled or failed read ends the upload before anything is sent to the meter.
-            If Cancel Then
+            ' A cancelled or failed read ends the upload before anything is sent to the meter. An
+            ' empty file has nothing to send and is reported as bad data.
+            If Not Cancel AndAlso objThmData.Count = 0 Then RaiseEvent DataError(Me, FileName)
+            If Cancel OrElse objThmData.Count = 0 Then
                 _Complete(True)
                 Exit Sub
             End If

@@ -624,7 +624,8 @@ Public Class ThmDataForm
             Else
                 ReDim ThmData_Graph(ThmDataListView.SelectedItems.Count - 1)
                 For i As Integer = 0 To ThmDataListView.SelectedItems.Count - 1
-                    ThmData_Graph(i) = ThmData_List(ThmDataListView.SelectedItems(i).Index)
+                    ' The Item column holds the 1-based place in ThmData_List, which a sort leaves as it is.
+                    ThmData_Graph(i) = ThmData_List(CInt(ThmDataListView.SelectedItems(i).Text) - 1)
                 Next i
             End If
 

@@ -78,6 +78,7 @@ Public Class ProgramFixture
 
     Public Sub New(Optional ByVal Readings As Integer = 5, Optional ByVal Capacity As Integer = 20)
         TM_184.PortControl.IsClosingAll = False
+        TM_184.My.MySettings.Default.Reset()
         StandIn = StartStandIn(Link, Readings, Capacity, Commands)
         Form.Show()
         Form.StartAutoPort()
@@ -92,6 +93,7 @@ Public Class ProgramFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If TM_184.Main.frmThmData IsNot Nothing Then TM_184.Main.frmThmData.Close()
         Form.Close()
         StopProcess(StandIn)
         Application.DoEvents()
