@@ -33,7 +33,7 @@ Public Class AlarmForm
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) _
-        Handles OK_Button.Click
+        Handles Cancel_Button.Click
 
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
@@ -94,8 +94,9 @@ Public Class AlarmForm
         '### add event handler ### 
         'add RecvackOfGetAlarmSettings event handler
         AddHandler g_Meter.RecvAckOfGetAlarmSettings, AddressOf Me.Meter_RecvAckOfGetAlarmSettings
+        AddHandler g_Meter.RecvAckOfSetAlarmSettings, AddressOf Me.Meter_RecvAckOfSetAlaramSettings
 
-        AddHandler g_Meter.PortOnline, AddressOf Me.Meter_PortOffline
+        AddHandler g_Meter.PortOffline, AddressOf Me.Meter_PortOffline
         AddHandler g_Meter.PortOnline, AddressOf Me.Meter_PortOnline
 
     End Sub
@@ -105,8 +106,9 @@ Public Class AlarmForm
         '### remove event handler ### 
         'remove RecvackOfGetAlarmSettings event handler
         RemoveHandler g_Meter.RecvAckOfGetAlarmSettings, AddressOf Me.Meter_RecvAckOfGetAlarmSettings
+        RemoveHandler g_Meter.RecvAckOfSetAlarmSettings, AddressOf Me.Meter_RecvAckOfSetAlaramSettings
 
-        RemoveHandler g_Meter.PortOnline, AddressOf Me.Meter_PortOffline
+        RemoveHandler g_Meter.PortOffline, AddressOf Me.Meter_PortOffline
         RemoveHandler g_Meter.PortOnline, AddressOf Me.Meter_PortOnline
 
     End Sub

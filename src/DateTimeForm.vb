@@ -57,13 +57,13 @@ Public Class DateTimeForm
 
     Private Sub Meter_AddHandlers()
         AddHandler g_Meter.RecvAckOfGetDeviceDateTime, AddressOf Meter_RecvAckOfGetDeviceDateTime
-        AddHandler g_Meter.PortOnline, AddressOf Meter_PortOffline
+        AddHandler g_Meter.PortOffline, AddressOf Meter_PortOffline
         AddHandler g_Meter.PortOnline, AddressOf Meter_PortOnline
     End Sub
 
     Private Sub Meter_RemoveHandlers()
         RemoveHandler g_Meter.RecvAckOfGetDeviceDateTime, AddressOf Meter_RecvAckOfGetDeviceDateTime
-        RemoveHandler g_Meter.PortOnline, AddressOf Meter_PortOffline
+        RemoveHandler g_Meter.PortOffline, AddressOf Meter_PortOffline
         RemoveHandler g_Meter.PortOnline, AddressOf Meter_PortOnline
     End Sub
 

@@ -241,6 +241,7 @@ Public Class GraphForm
 
     Private Sub DrawGraphTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DrawGraphTimer.Tick
         If Me.ReveivedNewData Then
+            Me.ReveivedNewData = False
             Me.DrawNewThmData(Me.mThmData)
         Else
             Me.DrawEmptyThmData()

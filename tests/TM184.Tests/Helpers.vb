@@ -100,3 +100,26 @@ Public Class ProgramFixture
         TM_184.PortControl.IsClosingAll = False
     End Sub
 End Class
+
+''' <summary>Closes each message box as it opens, keeping its text.</summary>
+Public Class MessageBoxes
+    Implements IDisposable
+
+    Public ReadOnly Texts As New List(Of String)
+    Private WithEvents Watch As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        Watch.Start()
+    End Sub
+
+    Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watch.Tick
+        For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.GetType().Name = "MessageBoxForm").ToList()
+            Texts.Add(CStr(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box)))
+            Box.Close()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Watch.Stop()
+    End Sub
+End Class
