@@ -144,6 +144,10 @@ Module RemoteControl
         End Sub
 
         Private Sub ConnectedMeter_AddHandlers()
+            ' A rescan comes here again while the reply and port-closed handlers of the last scan
+            ' are still attached: they come off first, so each is attached once.
+            RemoveHandler ConnectedMeter.RecvAckOfRetrieveDeviceInformation, AddressOf ConnectedMeter_RecvAckOfRetrieveDeviceInformation
+            RemoveHandler ConnectedMeter.Port.PortClosed, AddressOf ConnectedMeter_PortClosed
             AddHandler ConnectedMeter.RecvAckOfRetrieveDeviceInformation, AddressOf ConnectedMeter_RecvAckOfRetrieveDeviceInformation
             AddHandler ConnectedMeter.OutputError, AddressOf ConnectedMeter_OutputError
             AddHandler ConnectedMeter.Port.PortClosed, AddressOf ConnectedMeter_PortClosed

@@ -80,10 +80,15 @@ Public Class ProgramFixture
         TM_184.PortControl.IsClosingAll = False
         TM_184.My.MySettings.Default.Reset()
         StandIn = StartStandIn(Link, Readings, Capacity, Commands)
-        Form.Show()
-        Form.StartAutoPort()
-        Assert.True(WaitFor(Function() TM_184.g_Meter.IsOnline() AndAlso Form.PortStatusToolStripStatusLabel.Text = Link AndAlso _
-                                       Form.MeterIdToolStripStatusLabel.Text <> New String("-"c, 9) AndAlso Form.SensorIdToolStripStatusLabel.Text <> New String("-"c, 9), 15000))
+        Try
+            Form.Show()
+            Form.StartAutoPort()
+            Assert.True(WaitFor(Function() TM_184.g_Meter.IsOnline() AndAlso Form.PortStatusToolStripStatusLabel.Text = Link AndAlso _
+                                           Form.MeterIdToolStripStatusLabel.Text <> New String("-"c, 9) AndAlso Form.SensorIdToolStripStatusLabel.Text <> New String("-"c, 9), 15000))
+        Catch
+            Dispose()
+            Throw
+        End Try
     End Sub
 
     Public Function CommandsSent(ByVal Command As String) As List(Of String)

@@ -34,9 +34,17 @@ Public Class MainFormTests
         Assert.Equal(New String("-"c, 9), Form.MeterIdToolStripStatusLabel.Text)
         Assert.False(g_Meter.IsOnline())
 
-        Program.StandIn = StartStandIn(Program.Link, 2, 30)
+        Dim Commands As New List(Of String)
+        Program.StandIn = StartStandIn(Program.Link, 2, 30, Commands)
         Assert.True(WaitFor(Function() Form.ThmDataCountToolStripStatusLabel.Text = "2/30", 20000))
         Assert.Equal(Program.Link, Form.PortStatusToolStripStatusLabel.Text)
+
+        ' The rescan answers the meter's device information once: one display query, not one per scan.
+        g_Meter.SendCMD_RetrieveDeviceInformation()
+        Pump(1000)
+        SyncLock Commands
+            Assert.Equal(2, Commands.Where(Function(Line) Line.StartsWith("cmd 32")).Count())
+        End SyncLock
     End Sub
 
     <Fact>
