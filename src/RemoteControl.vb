@@ -528,6 +528,10 @@ Format_Error:
             ' The list view is shown again before Close clears ThmListForm, so it is visible again
             ' after success, cancel or error alike.
             ThmListForm.ThmDataListView.Show()
+            ' Under Mono the column headers stay hidden after Hide and Show; setting the view again
+            ' brings them back.
+            ThmListForm.ThmDataListView.View = View.List
+            ThmListForm.ThmDataListView.View = View.Details
             Close()
             RaiseEvent Complete(Me, Cancel)
         End Sub

@@ -380,10 +380,10 @@ Public Class ThmDataForm
         dbYRange = (MaxTemperature - MinTemperature) + OVERLOAD_SCALE
         dbYRange_Humidity = (MaxHumidity - MinHumidity) + OVERLOAD_SCALE
 
-        ' Calculate unit per pixel
+        ' Calculate unit per pixel: the range spans the rows from MaxY to MinY, where the labels are.
         fUnitPerPixelX = GraphWidth / (dbTimeRange)
-        fUnitPerPixelY_Temperature = GraphHeight / (dbYRange)
-        fUnitPerPixelY_Humidity = GraphHeight / (dbYRange_Humidity)
+        fUnitPerPixelY_Temperature = (MinY - MaxY) / (dbYRange)
+        fUnitPerPixelY_Humidity = (MinY - MaxY) / (dbYRange_Humidity)
 
         ' create the array
         For ii = 0 To ThmData_Graph.GetUpperBound(0)

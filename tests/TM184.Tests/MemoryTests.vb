@@ -204,8 +204,10 @@ Public Class ReadingFileTests
         Assert.Equal(4, List.ThmData_Graph.Length)
         Assert.Equal("09:01:30", List.MinTimeLabel.Text)
         Assert.Equal("09:05:30", List.MaxTimeLabel.Text)
+        ' The humidity line stays between the scale rows, a twelfth of the height from the top and the bottom.
         Dim Image As Bitmap = CType(List.ThmDataGraphPictureBox.Image, Bitmap)
-        Assert.True(Enumerable.Range(0, Image.Width).Any(Function(X) Enumerable.Range(0, Image.Height).Any(Function(Y) Image.GetPixel(X, Y).ToArgb() = Color.Blue.ToArgb())))
+        Dim BlueRows As List(Of Integer) = Enumerable.Range(0, Image.Height).Where(Function(Y) Enumerable.Range(0, Image.Width).Any(Function(X) Image.GetPixel(X, Y).ToArgb() = Color.Blue.ToArgb())).ToList()
+        Assert.True(BlueRows.Min() >= Image.Height \ 12 - 1 AndAlso BlueRows.Max() <= Image.Height - Image.Height \ 12 + 1)
 
         ' Sorted by temperature, the first two rows are the readings of 09:03 and 09:05.
         List.ViewThmDataList()
