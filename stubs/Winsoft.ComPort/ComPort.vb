@@ -9,34 +9,27 @@ Namespace Global.Winsoft.ComPort
 
     Public Enum Parity
         None
-        Odd
         Even
     End Enum
 
     Public Enum DataBits
         Five = 5
-        Six = 6
         Seven = 7
-        Eight = 8
     End Enum
 
     Public Enum StopBits
         One
-        Two
     End Enum
 
     Public Enum DtrControl
-        Disabled
         Enabled
     End Enum
 
     Public Enum RtsControl
-        Disabled
         Enabled
     End Enum
 
     Public Enum XOnXOffControl
-        None
         Incoming
     End Enum
 
@@ -58,9 +51,7 @@ Namespace Global.Winsoft.ComPort
         ' Offsets of c_cflag in struct termios, and of its bits.
         Private Const CFLAG_OFFSET As Integer = 8
         Private Const CSIZE As Integer = &H30
-        Private Const CSTOPB As Integer = &H40
         Private Const PARENB As Integer = &H100
-        Private Const PARODD As Integer = &H200
 
         <DllImport("libc", SetLastError:=True)> Private Shared Function open(ByVal path As String, ByVal flags As Integer) As Integer
         End Function
@@ -87,9 +78,9 @@ Namespace Global.Winsoft.ComPort
 
         Public DeviceName As String = ""
         Public BaudRate As Integer = 9600
-        Public Parity As Parity = Parity.None
-        Public DataBits As DataBits = DataBits.Eight
-        Public StopBits As StopBits = StopBits.One
+        Public Parity As Parity
+        Public DataBits As DataBits
+        Public StopBits As StopBits
         Public ReadOnly FlowControl As New FlowControl
 
         Public ReadOnly Property Active() As Boolean
@@ -128,10 +119,9 @@ Namespace Global.Winsoft.ComPort
                 cfmakeraw(Termios)
                 Check(cfsetspeed(Termios, Speed(BaudRate)), "cfsetspeed")
                 Dim CFlag As Integer = BitConverter.ToInt32(Termios, CFLAG_OFFSET)
-                CFlag = (CFlag And Not (CSIZE Or CSTOPB Or PARENB Or PARODD)) Or ((DataBits - 5) << 4)
-                If StopBits = StopBits.Two Then CFlag = CFlag Or CSTOPB
-                If Parity <> Parity.None Then CFlag = CFlag Or PARENB
-                If Parity = Parity.Odd Then CFlag = CFlag Or PARODD
+                ' One stop bit; even parity sets PARENB.
+                CFlag = (CFlag And Not (CSIZE Or PARENB)) Or ((DataBits - 5) << 4)
+                If Parity = Parity.Even Then CFlag = CFlag Or PARENB
                 Array.Copy(BitConverter.GetBytes(CFlag), 0, Termios, CFLAG_OFFSET, 4)
                 Check(tcsetattr(Handle, TCSANOW, Termios), "tcsetattr")
             Catch

@@ -145,7 +145,7 @@ Public Class MeterNoAnswerTests
         Dim Link As String = NewLink()
         Dim Pair As Process = SocatPair(Link & "a", Link & "b")
         Dim Meter As Meter = OpenMeter(Link & "a")
-        Dim Peer As Winsoft.ComPort.ComPort = PortControl.NewSerialPort(Link & "b", 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Eight, Winsoft.ComPort.StopBits.One)
+        Dim Peer As Winsoft.ComPort.ComPort = PortControl.NewSerialPort(Link & "b", 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Five, Winsoft.ComPort.StopBits.One)
         Peer.Open()
         Try
             Dim Events As New List(Of String)

@@ -5,8 +5,8 @@ Public Class PortControlTests
 
     Private ReadOnly Link As String = "/tmp/tm184-pc-" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Private ReadOnly Pair As Process = SocatPair(Link & "a", Link & "b")
-    Private ReadOnly Port As New TM_184.PortControl(TM_184.PortControl.NewSerialPort(Link & "a", 38400, Parity.None, DataBits.Eight, StopBits.One), New Timer, New Timer, New Timer)
-    Private ReadOnly Peer As ComPort = TM_184.PortControl.NewSerialPort(Link & "b", 38400, Parity.None, DataBits.Eight, StopBits.One)
+    Private ReadOnly Port As New TM_184.PortControl(TM_184.PortControl.NewSerialPort(Link & "a", 38400, Parity.None, DataBits.Five, StopBits.One), New Timer, New Timer, New Timer)
+    Private ReadOnly Peer As ComPort = TM_184.PortControl.NewSerialPort(Link & "b", 38400, Parity.None, DataBits.Five, StopBits.One)
     Private ReadOnly Events As New List(Of String)
 
     Public Sub New()
