@@ -66,8 +66,9 @@ Public Class GraphForm
 
 
     Private Sub GraphForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' Keeps the main menu's check mark in step with whether this window is open.
+        ' Keeps both menus' check marks in step with whether this window is open.
         frmMain.ViewGraphToolStripMenuItem.Checked = False
+        frmMain.ViewGraph2ToolStripMenuItem.Checked = False
     End Sub
 
     Private Sub GraphForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -174,8 +174,11 @@ Public Class MainForm
         StartAutoPort()
     End Sub
 
-    Private Sub GraphToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ViewGraphToolStripMenuItem.Click
-        ' ViewGraph uses CheckOnClick, so Checked already holds the new state when Click fires.
+    Private Sub GraphToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ViewGraphToolStripMenuItem.Click, ViewGraph2ToolStripMenuItem.Click
+        ' Both items use CheckOnClick, so Checked already holds the new state when Click fires.
+        ' The other item follows the one clicked.
+        ViewGraphToolStripMenuItem.Checked = CType(sender, ToolStripMenuItem).Checked
+        ViewGraph2ToolStripMenuItem.Checked = ViewGraphToolStripMenuItem.Checked
         If CType(sender, ToolStripMenuItem).Checked = True Then
             GraphForm.Show(Me)
         Else
@@ -312,6 +315,7 @@ Public Class MainForm
             CheckToolBAR_Erase(), CheckToolBAR_DateTime(), CheckToolBAR_Alarm(), _
             CheckToolBAR_Connect())
         ViewGraphToolStripMenuItem.Enabled = g_Meter.IsOnline()
+        ViewGraph2ToolStripMenuItem.Enabled = ViewGraphToolStripMenuItem.Enabled
     End Sub
 
     Public Function CheckToolBAR_StartRecording() As Boolean

@@ -79,6 +79,7 @@ Public Class ProgramFixture
     Public Sub New(Optional ByVal Readings As Integer = 5, Optional ByVal Capacity As Integer = 20)
         TM_184.PortControl.IsClosingAll = False
         TM_184.My.MySettings.Default.Reset()
+        TM_184.Main.frmMain = Form
         StandIn = StartStandIn(Link, Readings, Capacity, Commands)
         Try
             Form.Show()

@@ -89,6 +89,22 @@ Public Class LiveTests
     End Sub
 
     <Fact>
+    Public Sub LiveGraph_FromTheMeterMenu_OpensAndCloses_WithBothCheckMarksInStep()
+        Form.ViewGraph2ToolStripMenuItem.PerformClick()
+        Assert.True(TM_184.My.MyProject.Forms.GraphForm.Visible)
+        Assert.True(Form.ViewGraphToolStripMenuItem.Checked)
+        Form.ViewGraph2ToolStripMenuItem.PerformClick()
+        Assert.False(TM_184.My.MyProject.Forms.GraphForm.Visible)
+        Assert.False(Form.ViewGraphToolStripMenuItem.Checked)
+
+        ' Closing the graph window itself clears both check marks.
+        Form.ViewGraphToolStripMenuItem.PerformClick()
+        Assert.True(Form.ViewGraph2ToolStripMenuItem.Checked)
+        TM_184.My.MyProject.Forms.GraphForm.Close()
+        Assert.False(Form.ViewGraph2ToolStripMenuItem.Checked)
+    End Sub
+
+    <Fact>
     Public Sub DateTimeDialog_ShowsTheMeterClock_AndSetsIt()
         Dim Dialog As New DateTimeForm
         Try

@@ -222,6 +222,15 @@ Public Class ReadingFileTests
     End Sub
 
     <Fact>
+    Public Sub SeriesColours_StillAtTheirDefaults_SurviveSaveAndReload()
+        Dim Settings = TM_184.My.MySettings.Default
+        Settings.Save()
+        Settings.Reload()
+        Assert.Equal(Color.Black, Settings.LogGraph_TemperatureColor)
+        Assert.Equal(Color.Red, Settings.MeasuredGraph_DewPointTempColor)
+    End Sub
+
+    <Fact>
     Public Sub GraphOptions_ApplyOkAndCancel()
         Save(New List(Of Meter.THM_DATA) From {Reading(1, 253, 455), Reading(2, 200, 300)})
         Open()
