@@ -304,6 +304,8 @@ Public Class GraphForm
         Dim newBitMap = New Bitmap(objBitmap.Width, objBitmap.Width)
         Dim newGraphics = Graphics.FromImage(newBitMap)
         newGraphics.DrawImage(objBitmap, 0, 0, New Rectangle(Me.mGraphWidth, 0, Me.mGraphWidth, Me.mGraphHeight), GraphicsUnit.Pixel)
+        newGraphics.Dispose()
+        objBitmap.Dispose()
 
         objBitmap = newBitMap
         newBitMap = Nothing
@@ -382,16 +384,22 @@ Public Class GraphForm
             objGraphic = Graphics.FromImage(Me.mDualTemperatureBitMap)
             objPen = New Pen(My.Settings.MeasuredGraph_TemperatureColor)
             objGraphic.DrawLine(objPen, CSng(Me.mLastX), CSng(Me.mLastY_Temperature), CSng(Me.mNewX), CSng(Me.mNewY_Temperature))
+            objGraphic.Dispose()
+            objPen.Dispose()
 
             'Humidity
             objGraphic = Graphics.FromImage(Me.mDualHumidityBitMap)
             objPen = New Pen(My.Settings.MeasuredGraph_HumidityColor)
             objGraphic.DrawLine(objPen, CSng(Me.mLastX), CSng(Me.mLastY_Humidity), CSng(Me.mNewX), CSng(Me.mNewY_Humidity))
+            objGraphic.Dispose()
+            objPen.Dispose()
 
             'Wet bulb temp
             objGraphic = Graphics.FromImage(Me.mDualWetBulbTempBitMap)
             objPen = New Pen(My.Settings.MeasuredGraph_WetBulbTempColor)
             objGraphic.DrawLine(objPen, CSng(Me.mLastX), CSng(Me.mLastY_WetBulbTemp), CSng(Me.mNewX), CSng(Me.mNewY_WetBulbTemp))
+            objGraphic.Dispose()
+            objPen.Dispose()
 
             'Dew point temp
             objGraphic = Graphics.FromImage(Me.mDualDewPointTempBitMap)
@@ -446,6 +454,7 @@ Public Class GraphForm
     ''' are drawn over earlier ones, so dew point ends up on top.
     ''' </summary>
     Private Sub CombineGraph()
+        Dim OldBitmap As Bitmap = Me.mGraphBitmap
         Me.InitGraphBitmap()
 
         Dim objGraphic = Graphics.FromImage(Me.mGraphBitmap)
@@ -466,12 +475,15 @@ Public Class GraphForm
             objGraphic.DrawImage(Me.mDualDewPointTempBitMap, New Rectangle(0, 0, Me.mGraphWidth, Me.mGraphHeight), New Rectangle(CInt(Me.mStartX), 0, Me.mGraphWidth, Me.mGraphHeight), GraphicsUnit.Pixel)
         End If
 
+        objGraphic.Dispose()
         Me.GraphPictureBox.Image = Me.mGraphBitmap
+        ' The bitmap shown before is let go once the new one is in its place.
+        If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
     End Sub
 
     ''' <summary>
-    ''' Recolours in place through a one-entry colour map. Only pixels exactly equal to OldColor are
-    ''' changed.
+    ''' Recolours the whole bitmap, both halves, in place through a one-entry colour map. Only pixels
+    ''' exactly equal to OldColor are changed.
     ''' </summary>
     Private Sub ChangeGraphColor(ByRef objBitmap As Bitmap, ByVal OldColor As Color, ByVal NewColor As Color)
         Dim objGraphic = Graphics.FromImage(objBitmap)
@@ -480,9 +492,10 @@ Public Class GraphForm
         map.OldColor = OldColor
         map.NewColor = NewColor
         att.SetRemapTable(New ColorMap() {map})
-        objGraphic.DrawImage(objBitmap, New Rectangle(0, 0, Me.mGraphWidth, Me.mGraphHeight), 0, 0, Me.mGraphWidth, Me.mGraphHeight, GraphicsUnit.Pixel, att)
+        objGraphic.DrawImage(objBitmap, New Rectangle(0, 0, objBitmap.Width, objBitmap.Height), 0, 0, objBitmap.Width, objBitmap.Height, GraphicsUnit.Pixel, att)
 
         att.Dispose()
+        objGraphic.Dispose()
     End Sub
 
     Private Sub TemperatureColorPictureBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TemperatureColorPictureBox.Click
@@ -497,6 +510,7 @@ Public Class GraphForm
             Me.TemperatureColorPictureBox.BackColor = objDialog.Color
             Me.CombineGraph()
         End If
+        objDialog.Dispose()
     End Sub
 
     Private Sub HumidityColorPictureBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles HumidityColorPictureBox.Click
@@ -509,6 +523,7 @@ Public Class GraphForm
             Me.HumidityColorPictureBox.BackColor = objDialog.Color
             Me.CombineGraph()
         End If
+        objDialog.Dispose()
     End Sub
 
     Private Sub WetBulbTempColorPictureBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WetBulbTempColorPictureBox.Click
@@ -521,6 +536,7 @@ Public Class GraphForm
             Me.WetBulbTempColorPictureBox.BackColor = objDialog.Color
             Me.CombineGraph()
         End If
+        objDialog.Dispose()
     End Sub
 
     Private Sub DewPointTempColorPictureBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DewPointTempColorPictureBox.Click
@@ -533,5 +549,6 @@ Public Class GraphForm
             Me.DewPointTempColorPictureBox.BackColor = objDialog.Color
             Me.CombineGraph()
         End If
+        objDialog.Dispose()
     End Sub
 End Class

@@ -313,7 +313,7 @@ Partial Class GraphOptionsForm
         Me.MinTemperatureNumericUpDown.Minimum = New Decimal(New Integer() {20, 0, 0, -2147483648})
         Me.MinTemperatureNumericUpDown.Name = "MinTemperatureNumericUpDown"
         Me.MinTemperatureNumericUpDown.Size = New System.Drawing.Size(56, 22)
-        Me.MinTemperatureNumericUpDown.TabIndex = 3
+        Me.MinTemperatureNumericUpDown.TabIndex = 1
         Me.MinTemperatureNumericUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label2
@@ -406,7 +406,7 @@ Partial Class GraphOptionsForm
         Me.MinHumidityNumericUpDown.Location = New System.Drawing.Point(88, 24)
         Me.MinHumidityNumericUpDown.Name = "MinHumidityNumericUpDown"
         Me.MinHumidityNumericUpDown.Size = New System.Drawing.Size(56, 22)
-        Me.MinHumidityNumericUpDown.TabIndex = 3
+        Me.MinHumidityNumericUpDown.TabIndex = 1
         Me.MinHumidityNumericUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label5

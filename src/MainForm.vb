@@ -463,6 +463,8 @@ Public Class MainForm
     End Sub
 
     Public Sub g_AutoPort_AddHandlers()
+        ' Off first, so each handler is attached once however often Connect is clicked.
+        g_AutoPort_RemoveHandlers()
         AddHandler Me.AutoPort.Start, AddressOf g_AutoPort_Start
         AddHandler Me.AutoPort.Complete, AddressOf g_AutoPort_Complete
     End Sub
@@ -472,7 +474,7 @@ Public Class MainForm
         RemoveHandler Me.AutoPort.Complete, AddressOf g_AutoPort_Complete
     End Sub
 
-    Private Sub g_AutoPort_Start(ByVal objAutoPort As AUTO_PORT) Handles AutoPort.Start
+    Private Sub g_AutoPort_Start(ByVal objAutoPort As AUTO_PORT)
         Me.Cursor = Cursors.WaitCursor
 
         CheckToolsBAR_ALL()
@@ -480,7 +482,7 @@ Public Class MainForm
         ShowStatusBAR_Message("Detecting port...")
     End Sub
 
-    Private Sub g_AutoPort_Complete(ByVal objAutoPort As AUTO_PORT) Handles AutoPort.Complete
+    Private Sub g_AutoPort_Complete(ByVal objAutoPort As AUTO_PORT)
         Me.Cursor = Cursors.Default
 
         CheckToolsBAR_ALL()
@@ -829,7 +831,7 @@ Public Class MainForm
             If Cancel = True AndAlso frmThmData IsNot Nothing Then
                 frmThmData.Close()
                 frmThmData = Nothing
-            Else
+            ElseIf Not Cancel Then
                 ' Marks the graph stale and redraws it now only if it is showing. The success path
                 ' relies on frmThmData set in StartOpenFile.
                 frmThmData.RedrawGraph = True
@@ -1146,9 +1148,12 @@ Public Class MainForm
                     ' reads MeterPictureBox.Image, which must be set before any button is drawn.
                     .DrawImage(Me.MeterPictureBox.Image, 0, 0, New Rectangle(ButtonImage(Index).Location.X, ButtonImage(Index).Location.Y, ButtonImage(Index).Image(Status).Width, ButtonImage(Index).Image(Status).Height), GraphicsUnit.Pixel)
                     .DrawImage(ButtonImage(Index).Image(Status), 0, 0)
+                    .Dispose()
                 End With
 
+                Dim OldImage As Image = Me.ButtonPictureBox(Index).Image
                 Me.ButtonPictureBox(Index).Image = ButtonDrawBuffer
+                If OldImage IsNot Nothing Then OldImage.Dispose()
             End With
         End Sub
 

@@ -430,21 +430,21 @@ Public Class PortControl
     End Function
 
     ''' <summary>
-    ''' Returns True once WriteBytes returns. Returns False when the port is not open or the write
-    ''' fails, and a failed write closes the port.
+    ''' Raises DataSent and returns True once WriteBytes returns. Returns False when the port is not
+    ''' open or the write fails, and a failed write closes the port.
     ''' </summary>
     Public Shared Function SendData(ByVal objPort As PortControl, ByVal bytOutBUF() As Byte) As Boolean
         Try
             If objPort.IsOpen Then
                 objPort.RaiseEvent_DataSending()
                 objPort.SerialPort.WriteBytes(bytOutBUF)
+                objPort.RaiseEvent_DataSent()
                 Return True
             End If
         Catch ex As Exception
             objPort.ClosePort()
         End Try
 
-        objPort.RaiseEvent_DataSent()
         Return False
     End Function
 
@@ -457,13 +457,13 @@ Public Class PortControl
             If objPort.IsOpen Then
                 objPort.RaiseEvent_DataSending()
                 objPort.SerialPort.WriteString(OutBUF)
+                objPort.RaiseEvent_DataSent()
                 Return True
             End If
         Catch ex As Exception
             objPort.ClosePort()
         End Try
 
-        objPort.RaiseEvent_DataSent()
         Return False
     End Function
 

@@ -1,6 +1,6 @@
 Module RemoteControl
 
-    Public g_Meter As New Meter("COM1", 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Five, Winsoft.ComPort.StopBits.One, 500, 100, 1000)
+    Public g_Meter As New Meter("COM1", 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Eight, Winsoft.ComPort.StopBits.One, 500, 100, 1000)
 
     Public Const strTemperatureUnit_Celsius As String = "°C"
     Public Const strTemperatureUnit_Fahrenheit As String = "°F"
@@ -220,9 +220,8 @@ Module RemoteControl
                     If ConnectedMeter.Port.IsOpen Then _
                         ConnectedMeter.SendCMD_RetrieveDeviceInformation()
                 Case PortControl.PORT_STATUS.Online
-                    ' The stored list is used here, not the fresh one, so it is refreshed only by
-                    ' a scan or by PortClosed.
-                    If Array.IndexOf(PortsName, ConnectedMeter.Port.PortName) < 0 Then _
+                    ' The fresh list is used here, so a port that has gone away is closed.
+                    If Array.IndexOf(_PortsName, ConnectedMeter.Port.PortName) < 0 Then _
                         ConnectedMeter.Port.ClosePort()
             End Select
 

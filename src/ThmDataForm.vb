@@ -179,6 +179,7 @@ Public Class ThmDataForm
 
     Public Sub CombineGraph()
 
+        Dim OldBitmap As Bitmap = FullBitmap
         FullBitmap = New Bitmap(GraphWidth, GraphHeight)
 
         Dim FullGraphics As Graphics
@@ -217,9 +218,11 @@ Public Class ThmDataForm
             FullGraphics.DrawImageUnscaled(DewPointTempBitMap, 0, 0)
         End If
         FullGraphics.Dispose()
+        myPen.Dispose()
 
-        ' Copy the Graph to the screen
+        ' Copy the Graph to the screen, then let go of the one shown before.
         ThmDataGraphPictureBox.Image = FullBitmap
+        If OldBitmap IsNot Nothing Then OldBitmap.Dispose()
 
     End Sub
 
@@ -480,6 +483,7 @@ Public Class ThmDataForm
     Public Sub DrawGraph_Temperature()
 
         ' A new Bitmap starts fully transparent, which lets CombineGraph stack the four layers.
+        If TemperatureBitMap IsNot Nothing Then TemperatureBitMap.Dispose()
         TemperatureBitMap = New Bitmap(GraphWidth, GraphHeight)
 
         Dim TemperatureGraphics As Graphics
@@ -490,11 +494,13 @@ Public Class ThmDataForm
         TemperatureGraphics = Graphics.FromImage(TemperatureBitMap)
         TemperatureGraphics.DrawLines(myPen, TemperaturePointArray)
         TemperatureGraphics.Dispose()
+        myPen.Dispose()
 
     End Sub
 
     Public Sub DrawGraph_Humidity()
 
+        If HumidityBitMap IsNot Nothing Then HumidityBitMap.Dispose()
         HumidityBitMap = New Bitmap(GraphWidth, GraphHeight)
 
         Dim HumidityGraphics As Graphics
@@ -505,10 +511,12 @@ Public Class ThmDataForm
         HumidityGraphics = Graphics.FromImage(HumidityBitMap)
         HumidityGraphics.DrawLines(myPen, HumidityPointArray)
         HumidityGraphics.Dispose()
+        myPen.Dispose()
     End Sub
 
     Public Sub DrawGraph_WetBulbTemp()
 
+        If WetBulbTempBitMap IsNot Nothing Then WetBulbTempBitMap.Dispose()
         WetBulbTempBitMap = New Bitmap(GraphWidth, GraphHeight)
 
         Dim WetBulbTempGraphics As Graphics
@@ -519,10 +527,12 @@ Public Class ThmDataForm
         WetBulbTempGraphics = Graphics.FromImage(WetBulbTempBitMap)
         WetBulbTempGraphics.DrawLines(myPen, WetBulbTempPointArray)
         WetBulbTempGraphics.Dispose()
+        myPen.Dispose()
     End Sub
 
     Public Sub DrawGraph_DewPointTemp()
 
+        If DewPointTempBitMap IsNot Nothing Then DewPointTempBitMap.Dispose()
         DewPointTempBitMap = New Bitmap(GraphWidth, GraphHeight)
 
         Dim DewPointTempGraphics As Graphics
@@ -533,6 +543,7 @@ Public Class ThmDataForm
         DewPointTempGraphics = Graphics.FromImage(DewPointTempBitMap)
         DewPointTempGraphics.DrawLines(myPen, DewPointTempPointArray)
         DewPointTempGraphics.Dispose()
+        myPen.Dispose()
     End Sub
 
     Private Sub OpenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripButton.Click
@@ -633,6 +644,8 @@ Public Class ThmDataForm
             ' Draw Graph
             '-----------------------------------------
             DrawSuccess = DrawPerformanceGraph()
+            ' A graph that could not be drawn is tried again at the next click.
+            RedrawGraph = Not DrawSuccess
             Me.Cursor = Cursors.Default
         End If
 

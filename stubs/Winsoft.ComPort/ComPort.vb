@@ -13,8 +13,8 @@ Namespace Global.Winsoft.ComPort
     End Enum
 
     Public Enum DataBits
-        Five = 5
         Seven = 7
+        Eight = 8
     End Enum
 
     Public Enum StopBits

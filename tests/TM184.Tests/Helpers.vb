@@ -49,7 +49,7 @@ Module Helpers
 
     ''' <summary>A Meter on Link with short timeouts, its port open.</summary>
     Public Function OpenMeter(ByVal Link As String) As TM_184.Meter
-        Dim Meter As New TM_184.Meter(Link, 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Five, Winsoft.ComPort.StopBits.One, 300, 20, 100)
+        Dim Meter As New TM_184.Meter(Link, 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Eight, Winsoft.ComPort.StopBits.One, 300, 20, 100)
         Assert.True(Meter.Port.OpenPort())
         Return Meter
     End Function

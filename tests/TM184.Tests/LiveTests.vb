@@ -89,6 +89,43 @@ Public Class LiveTests
     End Sub
 
     <Fact>
+    Public Sub LiveGraph_PastOneWidth_NewColourReachesTheWholeTrace_AndOldFramesAreLetGo()
+        TM_184.My.MySettings.Default.MeasuredGraph_TimeWidth = 4
+        Form.ViewGraphToolStripMenuItem.PerformClick()
+        Dim Graph As GraphForm = TM_184.My.MyProject.Forms.GraphForm
+        Graph.DrawGraphTimer.Stop()
+        Dim Reading As New Meter.THM_DATA
+        Reading.Temperature.MeterValue = 250
+        Reading.Humidity.MeterValue = 500
+        Reading.WetBulbTemp.MeterValue = 180
+        For Sample As Integer = 1 To 6
+            Graph.DrawNewThmData(Reading)
+        Next
+        ' Each new frame lets go of the one shown before.
+        Dim Shown As Image = Graph.GraphPictureBox.Image
+        Graph.DrawNewThmData(Reading)
+        Assert.Throws(Of ArgumentException)(Function() Shown.Width)
+
+        ' The trace now runs into the right half of its double-width bitmap. Magenta is picked in the
+        ' swatch's colour dialog.
+        Dim Pick As New Timer With {.Interval = 50}
+        AddHandler Pick.Tick, Sub()
+                                  For Each Dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Text = "Color").ToList()
+                                      Dim Owner As Reflection.FieldInfo = Dialog.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                      CType(Owner.GetValue(Dialog), ColorDialog).Color = Color.Magenta
+                                      Dialog.DialogResult = DialogResult.OK
+                                  Next
+                              End Sub
+        Pick.Start()
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Graph.TemperatureColorPictureBox, {EventArgs.Empty})
+        Pick.Stop()
+
+        Assert.True(Has(CType(Graph.GraphPictureBox.Image, Bitmap), Color.Magenta))
+        Assert.False(Has(CType(Graph.GraphPictureBox.Image, Bitmap), Color.Black))
+        Graph.Close()
+    End Sub
+
+    <Fact>
     Public Sub LiveGraph_FromTheMeterMenu_OpensAndCloses_WithBothCheckMarksInStep()
         Form.ViewGraph2ToolStripMenuItem.PerformClick()
         Assert.True(TM_184.My.MyProject.Forms.GraphForm.Visible)

@@ -48,6 +48,14 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub PortNameThatGoesAway_WhileTheLineStillAnswers_IsClosed()
+        IO.File.Delete(Program.Link)
+
+        Assert.True(WaitFor(Function() Form.PortStatusToolStripStatusLabel.Text = "No COM", 10000))
+        Assert.False(g_Meter.Port.IsOpen)
+    End Sub
+
+    <Fact>
     Public Sub LiveDisplay_DarkensExactlyTheLitSegments()
         ' Segment offsets inside a large digit, as the LCD places them; digit n is at (50 + 38n, 110).
         Dim SegmentCenter() As Point = {New Point(14, 2), New Point(26, 14), New Point(26, 38), New Point(14, 50), New Point(2, 38), New Point(2, 14), New Point(14, 26)}

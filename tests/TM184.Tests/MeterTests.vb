@@ -145,7 +145,7 @@ Public Class MeterNoAnswerTests
         Dim Link As String = NewLink()
         Dim Pair As Process = SocatPair(Link & "a", Link & "b")
         Dim Meter As Meter = OpenMeter(Link & "a")
-        Dim Peer As Winsoft.ComPort.ComPort = PortControl.NewSerialPort(Link & "b", 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Five, Winsoft.ComPort.StopBits.One)
+        Dim Peer As Winsoft.ComPort.ComPort = PortControl.NewSerialPort(Link & "b", 38400, Winsoft.ComPort.Parity.None, Winsoft.ComPort.DataBits.Eight, Winsoft.ComPort.StopBits.One)
         Peer.Open()
         Try
             Dim Events As New List(Of String)
@@ -166,6 +166,25 @@ Public Class MeterNoAnswerTests
             Peer.Close()
             StopProcess(Pair)
         End Try
+    End Sub
+
+End Class
+
+Public Class NumberBytesTests
+
+    ''' <summary>The frame's numbers go through these splits: the sign or top bit must not overflow.</summary>
+    <Fact>
+    Public Sub ToBytes_SplitsNegativeAndTopBitValues()
+        Dim Low, High As Byte
+        Dim Expected() As Byte = {&HFE, &HFF}
+        For Each Number As Object In New Object() {-2S, -2, -2L, &HFFFFFFFEUI, &HFFFFFFFFFFFFFFFEUL}
+            Misc.ToBytes(Number, Low, High)
+            Assert.Equal(Expected, New Byte() {Low, High})
+        Next
+        Assert.Equal(Expected, Misc.ToBytes(&HFFFFFFFFFFFFFFFEUL, 2))
+        Dim Buffer(2) As Byte
+        Misc.ToBytes(&HFFFFFFFFFFFFFFFEUL, Buffer, 1, 2)
+        Assert.Equal(New Byte() {0, &HFE, &HFF}, Buffer)
     End Sub
 
 End Class

@@ -5,14 +5,15 @@ Public Class PortControlTests
 
     Private ReadOnly Link As String = "/tmp/tm184-pc-" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Private ReadOnly Pair As Process = SocatPair(Link & "a", Link & "b")
-    Private ReadOnly Port As New TM_184.PortControl(TM_184.PortControl.NewSerialPort(Link & "a", 38400, Parity.None, DataBits.Five, StopBits.One), New Timer, New Timer, New Timer)
-    Private ReadOnly Peer As ComPort = TM_184.PortControl.NewSerialPort(Link & "b", 38400, Parity.None, DataBits.Five, StopBits.One)
+    Private ReadOnly Port As New TM_184.PortControl(TM_184.PortControl.NewSerialPort(Link & "a", 38400, Parity.None, DataBits.Eight, StopBits.One), New Timer, New Timer, New Timer)
+    Private ReadOnly Peer As ComPort = TM_184.PortControl.NewSerialPort(Link & "b", 38400, Parity.None, DataBits.Eight, StopBits.One)
     Private ReadOnly Events As New List(Of String)
 
     Public Sub New()
         AddHandler Port.PortOpening, Sub(s, Name) Events.Add("Opening " & Name)
         AddHandler Port.PortOpened, Sub(s, Name) Events.Add("Opened " & Name)
         AddHandler Port.PortClosed, Sub(s) Events.Add("Closed")
+        AddHandler Port.DataSent, Sub(s) Events.Add("Sent")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -33,6 +34,11 @@ Public Class PortControlTests
     Public Sub OpenPort_FailsOnAMissingDevice()
         Assert.False(Port.OpenPort(Link & "missing"))
         Assert.False(Port.IsOpen)
+
+        ' Nothing is sent on a closed port, and nothing is reported as sent.
+        Assert.False(Port.SendData(New Byte() {1}))
+        Assert.False(Port.SendData("A"))
+        Assert.DoesNotContain("Sent", Events)
     End Sub
 
     <Fact>
@@ -41,8 +47,10 @@ Public Class PortControlTests
         Peer.Open()
 
         Assert.True(Port.SendData(New Byte() {1, 2, 250}))
-        Assert.True(WaitFor(Function() Peer.InputCount() = 3))
-        Assert.Equal(New Byte() {1, 2, 250}, Peer.ReadBytes(3))
+        Assert.True(Port.SendData("A"))
+        Assert.Equal({"Sent", "Sent"}, Events.Where(Function(E) E = "Sent"))
+        Assert.True(WaitFor(Function() Peer.InputCount() = 4))
+        Assert.Equal(New Byte() {1, 2, 250, 65}, Peer.ReadBytes(4))
 
         Peer.WriteBytes(New Byte() {9, 8})
         Dim Received() As Byte = Nothing
