@@ -89,6 +89,20 @@ Public Class LiveTests
     End Sub
 
     <Fact>
+    Public Sub LiveGraph_TicksWithoutANewReading_LeaveGaps()
+        ' Ten ticks a second and a reading each second: a line joins only two ticks in a row that
+        ' both had a new reading, which leaves a few pixels at most.
+        TM_184.My.MySettings.Default.MeasuredGraph_SamplingTime = TimeSpan.FromMilliseconds(100)
+        Form.ViewGraphToolStripMenuItem.PerformClick()
+        Dim Graph As GraphForm = TM_184.My.MyProject.Forms.GraphForm
+        Pump(3000)
+        Dim Image As Bitmap = CType(Graph.GraphPictureBox.Image, Bitmap)
+        Dim Black As Integer = Enumerable.Range(0, Image.Width).Sum(Function(X) Enumerable.Range(0, Image.Height).Count(Function(Y) Image.GetPixel(X, Y).ToArgb() = Color.Black.ToArgb()))
+        Graph.Close()
+        Assert.InRange(Black, 0, 20)
+    End Sub
+
+    <Fact>
     Public Sub LiveGraph_PastOneWidth_NewColourReachesTheWholeTrace_AndOldFramesAreLetGo()
         TM_184.My.MySettings.Default.MeasuredGraph_TimeWidth = 4
         Form.ViewGraphToolStripMenuItem.PerformClick()
@@ -200,15 +214,21 @@ Public Class LiveTests
     <Fact>
     Public Sub MeterGoingAway_WithADialogOpen_ShowsTheCommunicationError()
         Dim Dialog As New DateTimeForm
+        Dim Alarm As New AlarmForm
         Try
             Dialog.Show()
+            Alarm.Show()
+            Assert.True(WaitFor(Function() Alarm.OK_Button.Enabled))
             StopProcess(Program.StandIn)
 
-            Assert.True(WaitFor(Function() Boxes.Texts.Count = 1, 8000))
-            Assert.Equal("Meter no response!", Boxes.Texts(0))
+            Assert.True(WaitFor(Function() Boxes.Texts.Count = 2, 8000))
+            Assert.Contains("Meter no response!", Boxes.Texts)
+            Assert.Contains("A error occur in communication with Meter.", Boxes.Texts)
             Assert.False(Dialog.cmdApply.Enabled)
+            Assert.False(Alarm.OK_Button.Enabled)
         Finally
             Dialog.Close()
+            Alarm.Close()
         End Try
     End Sub
 
