@@ -94,7 +94,7 @@ Public Class AlarmForm
         '### add event handler ### 
         'add RecvackOfGetAlarmSettings event handler
         AddHandler g_Meter.RecvAckOfGetAlarmSettings, AddressOf Me.Meter_RecvAckOfGetAlarmSettings
-        AddHandler g_Meter.RecvAckOfSetAlarmSettings, AddressOf Me.Meter_RecvAckOfSetAlaramSettings
+        AddHandler g_Meter.RecvAckOfSetAlarmSettings, AddressOf Me.Meter_RecvAckOfSetAlarmSettings
 
         AddHandler g_Meter.PortOffline, AddressOf Me.Meter_PortOffline
         AddHandler g_Meter.PortOnline, AddressOf Me.Meter_PortOnline
@@ -106,14 +106,14 @@ Public Class AlarmForm
         '### remove event handler ### 
         'remove RecvackOfGetAlarmSettings event handler
         RemoveHandler g_Meter.RecvAckOfGetAlarmSettings, AddressOf Me.Meter_RecvAckOfGetAlarmSettings
-        RemoveHandler g_Meter.RecvAckOfSetAlarmSettings, AddressOf Me.Meter_RecvAckOfSetAlaramSettings
+        RemoveHandler g_Meter.RecvAckOfSetAlarmSettings, AddressOf Me.Meter_RecvAckOfSetAlarmSettings
 
         RemoveHandler g_Meter.PortOffline, AddressOf Me.Meter_PortOffline
         RemoveHandler g_Meter.PortOnline, AddressOf Me.Meter_PortOnline
 
     End Sub
 
-    Private Sub Meter_RecvAckOfSetAlaramSettings(ByVal objMeter As Meter)
+    Private Sub Meter_RecvAckOfSetAlarmSettings(ByVal objMeter As Meter)
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

@@ -13,7 +13,7 @@ Public Class GraphForm
     ''' Set by the meter event and read on each timer tick to choose between plotting a point and
     ''' leaving a gap.
     ''' </summary>
-    Private ReveivedNewData As Boolean = False
+    Private ReceivedNewData As Boolean = False
 
     Private mMinTemperature As Double
     Private mMaxTemperature As Double
@@ -241,8 +241,8 @@ Public Class GraphForm
     End Sub
 
     Private Sub DrawGraphTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DrawGraphTimer.Tick
-        If Me.ReveivedNewData Then
-            Me.ReveivedNewData = False
+        If Me.ReceivedNewData Then
+            Me.ReceivedNewData = False
             Me.DrawNewThmData(Me.mThmData)
         Else
             Me.DrawEmptyThmData()
@@ -254,7 +254,7 @@ Public Class GraphForm
     ''' </summary>
     Public Sub g_Meter_RecvCmdOfReportTHMData(ByVal objMeter As Meter, ByVal objThmData As Meter.THM_DATA)
         Me.mThmData = objThmData
-        Me.ReveivedNewData = True
+        Me.ReceivedNewData = True
     End Sub
 
     Private Sub MakeThmDataGraphScaleLabel()

@@ -53,7 +53,7 @@ Public Class GraphOptionsForm
 
     End Sub
 
-    Private Sub frmEmfScale_Load(ByVal sender As Object, _
+    Private Sub GraphOptionsForm_Load(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles Me.Load
 
         frmThmData.OptionsToolStripButton.Enabled = False
@@ -447,7 +447,7 @@ Public Class GraphOptionsForm
         MinTemperatureUnitLabel.Text = "°C"
         MaxTemperatureUnitLabel.Text = "°C"
 
-        ' Udate minimum and maximum values of numeric up down control
+        ' Update minimum and maximum values of numeric up down control
 
         Dim decValue As Decimal
 
@@ -489,7 +489,7 @@ Public Class GraphOptionsForm
         MinTemperatureUnitLabel.Text = "°F"
         Me.MaxTemperatureUnitLabel.Text = "°F"
 
-        ' Udate minimum and maximum values of numeric up down control
+        ' Update minimum and maximum values of numeric up down control
 
         Dim decValue As Decimal
 

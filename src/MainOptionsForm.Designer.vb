@@ -27,7 +27,7 @@ Partial Class MainOptionsForm
         Me.cmdCancel = New System.Windows.Forms.Button
         Me.cmdOK = New System.Windows.Forms.Button
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.SamplingTimeDataTimePicker = New System.Windows.Forms.DateTimePicker
+        Me.SamplingTimeDateTimePicker = New System.Windows.Forms.DateTimePicker
         Me.lblSamplingTime = New System.Windows.Forms.Label
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
@@ -52,7 +52,7 @@ Partial Class MainOptionsForm
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.SamplingTimeDataTimePicker)
+        Me.GroupBox1.Controls.Add(Me.SamplingTimeDateTimePicker)
         Me.GroupBox1.Controls.Add(Me.lblSamplingTime)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 0)
         Me.GroupBox1.Name = "GroupBox1"
@@ -60,16 +60,16 @@ Partial Class MainOptionsForm
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
         '
-        'SamplingTimeDataTimePicker
+        'SamplingTimeDateTimePicker
         '
-        Me.SamplingTimeDataTimePicker.CustomFormat = "HH:mm:ss"
-        Me.SamplingTimeDataTimePicker.Font = New System.Drawing.Font("PMingLiU", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.SamplingTimeDataTimePicker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.SamplingTimeDataTimePicker.Location = New System.Drawing.Point(104, 20)
-        Me.SamplingTimeDataTimePicker.Name = "SamplingTimeDataTimePicker"
-        Me.SamplingTimeDataTimePicker.ShowUpDown = True
-        Me.SamplingTimeDataTimePicker.Size = New System.Drawing.Size(80, 22)
-        Me.SamplingTimeDataTimePicker.TabIndex = 1
+        Me.SamplingTimeDateTimePicker.CustomFormat = "HH:mm:ss"
+        Me.SamplingTimeDateTimePicker.Font = New System.Drawing.Font("PMingLiU", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
+        Me.SamplingTimeDateTimePicker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.SamplingTimeDateTimePicker.Location = New System.Drawing.Point(104, 20)
+        Me.SamplingTimeDateTimePicker.Name = "SamplingTimeDateTimePicker"
+        Me.SamplingTimeDateTimePicker.ShowUpDown = True
+        Me.SamplingTimeDateTimePicker.Size = New System.Drawing.Size(80, 22)
+        Me.SamplingTimeDateTimePicker.TabIndex = 1
         '
         'lblSamplingTime
         '
@@ -105,6 +105,6 @@ Partial Class MainOptionsForm
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents cmdOK As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents SamplingTimeDataTimePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents SamplingTimeDateTimePicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents lblSamplingTime As System.Windows.Forms.Label
 End Class

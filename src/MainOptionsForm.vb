@@ -9,7 +9,7 @@ Public Class MainOptionsForm
         End If
 
         ' Today's date only carries the time of day; any milliseconds are dropped.
-        SamplingTimeDataTimePicker.Value = New Date(Now.Year, Now.Month, Now.Day, _
+        SamplingTimeDateTimePicker.Value = New Date(Now.Year, Now.Month, Now.Day, _
                                                     My.Settings.Log_SamplingTime.Hours, _
                                                     My.Settings.Log_SamplingTime.Minutes, _
                                                     My.Settings.Log_SamplingTime.Seconds)
@@ -18,13 +18,13 @@ Public Class MainOptionsForm
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
-        Dim selectedDateTime As DateTime = SamplingTimeDataTimePicker.Value
+        Dim selectedDateTime As DateTime = SamplingTimeDateTimePicker.Value
         Dim selectedTimeSpan As New TimeSpan(selectedDateTime.Hour, selectedDateTime.Minute, selectedDateTime.Second)
         Dim oldTimeSpan As TimeSpan
 
         If selectedTimeSpan.TotalSeconds = 0 Then
             MsgBox("The Sampling Time can not be zero.", MsgBoxStyle.Critical)
-            SamplingTimeDataTimePicker.Focus()
+            SamplingTimeDateTimePicker.Focus()
             ' cmdOK's DialogResult is OK, so resetting it to None keeps the dialog open after a
             ' zero entry.
             Me.DialogResult = Windows.Forms.DialogResult.None

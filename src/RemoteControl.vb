@@ -82,7 +82,7 @@ Module RemoteControl
         ''' A given port name is tried first. If it cannot be opened, every port in the list is
         ''' tried in order.
         ''' </summary>
-        Public Sub _Start(Optional ByVal bytPortName As String = "")
+        Public Sub _Start(Optional ByVal strPortName As String = "")
             PortsName = System.IO.Ports.SerialPort.GetPortNames()
 
             ' With no ports the scan completes at once. _Complete also restarts the polling timer,
@@ -101,12 +101,12 @@ Module RemoteControl
 
             ' NextPort adds 1 before use, so -1 makes the first port the first one tried.
             Index = -1
-            NextPort(bytPortName)
+            NextPort(strPortName)
         End Sub
 
-        Public Sub NextPort(Optional ByVal bytPortName As String = "")
+        Public Sub NextPort(Optional ByVal strPortName As String = "")
             Do While True
-                If String.IsNullOrEmpty(bytPortName) Then
+                If String.IsNullOrEmpty(strPortName) Then
                     Index += 1
                     ' All ports were tried without an answer. The last port is closed and polling
                     ' resumes.
@@ -115,20 +115,20 @@ Module RemoteControl
                         _Complete()
                         Exit Sub
                     End If
-                    bytPortName = PortsName(Index)
+                    strPortName = PortsName(Index)
                 Else
                     ' With -1 the next pass increments to 0, so the whole list is tried after a
                     ' named port fails to open.
                     Index = -1
                 End If
 
-                If ConnectedMeter.Port.OpenPort(bytPortName) Then
+                If ConnectedMeter.Port.OpenPort(strPortName) Then
                     ' The scan goes on from the meter events: a device-information reply ends it,
                     ' and an OutputError moves to the next port.
                     ConnectedMeter.SendCMD_RetrieveDeviceInformation()
                     Exit Do
                 Else
-                    bytPortName = ""
+                    strPortName = ""
                 End If
             Loop
         End Sub

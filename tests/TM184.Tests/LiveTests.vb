@@ -59,13 +59,13 @@ Public Class LiveTests
     Public Sub SamplingTimeOptions_RefuseZero()
         Using Options As New MainOptionsForm
             Options.Show()
-            Options.SamplingTimeDataTimePicker.Value = Today
+            Options.SamplingTimeDateTimePicker.Value = Today
             Options.cmdOK.PerformClick()
             Assert.True(WaitFor(Function() Boxes.Texts.Count = 1))
             Assert.Equal("The Sampling Time can not be zero.", Boxes.Texts(0))
             Assert.Equal(TimeSpan.FromSeconds(1), TM_184.My.MySettings.Default.Log_SamplingTime)
 
-            Options.SamplingTimeDataTimePicker.Value = Today.AddSeconds(75)
+            Options.SamplingTimeDateTimePicker.Value = Today.AddSeconds(75)
             Options.cmdOK.PerformClick()
             Assert.Equal(TimeSpan.FromSeconds(75), TM_184.My.MySettings.Default.Log_SamplingTime)
         End Using
