@@ -103,7 +103,7 @@ Public Class DateTimeForm
 
     Public Sub ShowDateTimeOfMeter(ByVal dteDateTime As Date)
         ' Culture short date, then a 24-hour time such as 09:05:07.
-        txtMeterDateTime.Text = String.Format("{0" & ":d} {0" & ":HH:mm:ss}", dteDateTime)
+        txtMeterDateTime.Text = String.Format("{0:d} {0:HH:mm:ss}", dteDateTime)
     End Sub
 
 #End Region

@@ -308,7 +308,6 @@ Public Class GraphForm
         objBitmap.Dispose()
 
         objBitmap = newBitMap
-        newBitMap = Nothing
     End Sub
 
     ''' <summary>

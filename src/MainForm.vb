@@ -954,10 +954,7 @@ Public Class MainForm
 
         ' Taken from the current location before the bars and border change, so later layout
         ' changes do not affect it.
-        Dim oldlocation As Object = New Point(Me.Location.X - GraphicFormLocationOffset.X, Me.Location.Y - GraphicFormLocationOffset.Y)
-
-        'Get RealScreen Coordinates of the meter picturebox. 
-        Dim GraphicFormLocationNew As Point = Me.MeterPictureBox.PointToScreen(Me.MeterPictureBox.Location)
+        Dim OldLocation As New Point(Me.Location.X - GraphicFormLocationOffset.X, Me.Location.Y - GraphicFormLocationOffset.Y)
 
         ' Bars and border change together, so layout runs once at ResumeLayout.
         Me.SuspendLayout()
@@ -972,7 +969,7 @@ Public Class MainForm
         Me.TransparencyKey = Nothing
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
 
-        Me.Location = CType(oldlocation, Point)
+        Me.Location = OldLocation
 
         Me.ResumeLayout()
     End Sub

@@ -20,7 +20,6 @@ Public Class MainOptionsForm
 
         Dim selectedDateTime As DateTime = SamplingTimeDateTimePicker.Value
         Dim selectedTimeSpan As New TimeSpan(selectedDateTime.Hour, selectedDateTime.Minute, selectedDateTime.Second)
-        Dim oldTimeSpan As TimeSpan
 
         If selectedTimeSpan.TotalSeconds = 0 Then
             MsgBox("The Sampling Time can not be zero.", MsgBoxStyle.Critical)
@@ -29,7 +28,6 @@ Public Class MainOptionsForm
             ' zero entry.
             Me.DialogResult = Windows.Forms.DialogResult.None
         Else
-            oldTimeSpan = My.Settings.Log_SamplingTime
             My.Settings.Log_SamplingTime = selectedTimeSpan
         End If
 

@@ -330,7 +330,6 @@ Module RemoteControl
             Dim TempThmData As List(Of Meter.THM_DATA) = ThmData
             Close()
             RaiseEvent Complete(Me, TempThmData, Cancel)
-            TempThmData = Nothing
         End Sub
 
         ''' <summary>
