@@ -26,7 +26,7 @@ Public Class DateTimeForm
         If g_Meter.Port.Status = PortControl.PORT_STATUS.Offline Then Exit Sub
 
         '1000ms讀取一次現在Meter的時間
-        If g_Meter.OutputQueue_IndexOf(&H41) < 0 Then
+        If g_Meter.OutputQueue_IndexOf(Meter.COMMAND.GetDeviceDateTime) < 0 Then
             g_Meter.SendCMD_GetDeviceDateTime()
         End If
 

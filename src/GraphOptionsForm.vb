@@ -28,13 +28,13 @@ Public Class GraphOptionsForm
     ''' Element 0 is Celsius and element 1 is Fahrenheit. These arrays are indexed by
     ''' LogGraph_TemperatureUnit, so their order must match the values of TEMPERATURE_UNIT.
     ''' </summary>
-    Private Shared UpperBoundOfMinTemperature() As Double = {59.8, 139.6}
-    Private Shared LowerBoundOfMinTemperature() As Double = {-20.0, -4.0}
-    Private Shared DefaultOfMinTemperature() As Double = {-20.0, -4.0}
+    Private Shared UpperBoundOfMinTemperature() As Double = {UpperBoundOfMinTemperature_C, UpperBoundOfMinTemperature_F}
+    Private Shared LowerBoundOfMinTemperature() As Double = {LowerBoundOfMinTemperature_C, LowerBoundOfMinTemperature_F}
+    Private Shared DefaultOfMinTemperature() As Double = {DefaultOfMinTemperature_C, DefaultOfMinTemperature_F}
 
-    Private Shared UpperBoundOfMaxTemperature() As Double = {60.0, 140.0}
-    Private Shared LowerBoundOfMaxTemperature() As Double = {-19.8, -3.6}
-    Private Shared DefaultOfMaxTemperature() As Double = {60.0, 140.0}
+    Private Shared UpperBoundOfMaxTemperature() As Double = {UpperBoundOfMaxTemperature_C, UpperBoundOfMaxTemperature_F}
+    Private Shared LowerBoundOfMaxTemperature() As Double = {LowerBoundOfMaxTemperature_C, LowerBoundOfMaxTemperature_F}
+    Private Shared DefaultOfMaxTemperature() As Double = {DefaultOfMaxTemperature_C, DefaultOfMaxTemperature_F}
 
     Private Const UpperBoundOfMinHumidity As Double = 99.8
     Private Const LowerBoundOfMinHumidity As Double = 0.0
@@ -444,8 +444,8 @@ Public Class GraphOptionsForm
 
         If Not CelsiusRadioButton.Checked Then Exit Sub
 
-        MinTemperatureUnitLabel.Text = "°C"
-        MaxTemperatureUnitLabel.Text = "°C"
+        MinTemperatureUnitLabel.Text = RemoteControl.strTemperatureUnit_Celsius
+        MaxTemperatureUnitLabel.Text = RemoteControl.strTemperatureUnit_Celsius
 
         ' Update minimum and maximum values of numeric up down control
 
@@ -486,8 +486,8 @@ Public Class GraphOptionsForm
 
         If Not FahrenheitRadioButton.Checked Then Exit Sub
 
-        MinTemperatureUnitLabel.Text = "°F"
-        Me.MaxTemperatureUnitLabel.Text = "°F"
+        MinTemperatureUnitLabel.Text = RemoteControl.strTemperatureUnit_Fahrenheit
+        Me.MaxTemperatureUnitLabel.Text = RemoteControl.strTemperatureUnit_Fahrenheit
 
         ' Update minimum and maximum values of numeric up down control
 

@@ -1098,13 +1098,13 @@ Public Class MainForm
             ' Same length as ButtonImage so indexes line up with the enum. Slot 4 is left Nothing
             ' and is skipped when drawing and when adding handlers.
             ReDim ButtonPictureBox(ButtonImage.Length - 1)
-            Me.ButtonPictureBox(0) = objPowerButtonPictureBox
-            Me.ButtonPictureBox(1) = objTmpRhButtonPictureBox
-            Me.ButtonPictureBox(2) = objHoldButtonPictureBox
-            Me.ButtonPictureBox(3) = objMaxMinButtonPictureBox
-            Me.ButtonPictureBox(5) = objRecButtonPictureBox
-            Me.ButtonPictureBox(6) = objRelSetButtonPictureBox
-            Me.ButtonPictureBox(7) = objBacklightButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.POWER) = objPowerButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.TEMP_RH_WB_DP) = objTmpRhButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.HOLD) = objHoldButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.MAX_MIN) = objMaxMinButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.REC_C_F) = objRecButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.REL_SET_TIME) = objRelSetButtonPictureBox
+            Me.ButtonPictureBox(BitNUMBER_MeterKeyMAP.BACKLIGHT) = objBacklightButtonPictureBox
 
             For Index As Integer = 0 To METER_BUTTON.ButtonCount - 1
                 ' Skips the unused bit 4 slot.

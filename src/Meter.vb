@@ -9,7 +9,7 @@ Public Class Meter
     Private Const HEAD_COMMAND As Byte = &H2
     Private Const HEAD_ACK As Byte = &H6
 
-    Private Enum COMMAND As Byte
+    Public Enum COMMAND As Byte
         RetrieveDeviceInformation = &H30
         RetrieveDeviceID = &H31
         QueryDisplayImageData = &H32

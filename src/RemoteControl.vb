@@ -340,9 +340,9 @@ Module RemoteControl
         Private Function TemperatureTextToValue(ByVal Text As String) As Meter.THM_DATA.TEMPERATURE_DATA
             Dim TemperatureData As Meter.THM_DATA.TEMPERATURE_DATA
             If Text = "OL" Then
-                TemperatureData.MeterValue = 32767
+                TemperatureData.MeterValue = Int16.MaxValue
             ElseIf Text = "-OL" Then
-                TemperatureData.MeterValue = -32768
+                TemperatureData.MeterValue = Int16.MinValue
             ElseIf IsNumeric(Text) Then
                 TemperatureData.RealValue = CDec(Text)
             Else
@@ -387,7 +387,7 @@ Module RemoteControl
                             BufThmData.Temperature = TemperatureTextToValue(TemperatureText)
                             ' Humidity accepts "OL" but not "-OL"; "-OL" is a format error.
                             If HumidityText = "OL" Then
-                                BufThmData.Humidity.MeterValue = 32767
+                                BufThmData.Humidity.MeterValue = Int16.MaxValue
                             ElseIf IsNumeric(HumidityText) Then
                                 BufThmData.Humidity.RealValue = CDec(HumidityText)
                             Else

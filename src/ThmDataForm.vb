@@ -92,7 +92,7 @@ Public Class ThmDataForm
         Dim MarginY As Integer
         Dim MiddleLabelY, MaxLabelY, MinLabelY As Integer
 
-        SortedColumn = 0    ' item
+        SortedColumn = LIST_ITEM_INDEX.Item
 
         GraphWidth = ThmDataGraphPictureBox.ClientSize.Width
         GraphHeight = ThmDataGraphPictureBox.ClientSize.Height
@@ -283,10 +283,10 @@ Public Class ThmDataForm
             MaxTemperature = Double.MinValue
         Else
             Select Case My.Settings.LogGraph_TemperatureUnit
-                Case 0  ' °C
+                Case Meter.THM_DATA.TEMPERATURE_DATA.TEMPERATURE_UNIT.Celsius
                     MinTemperature = My.Settings.LogGraph_MinTemperature
                     MaxTemperature = My.Settings.LogGraph_MaxTemperature
-                Case 1  ' °F
+                Case Meter.THM_DATA.TEMPERATURE_DATA.TEMPERATURE_UNIT.Fahrenheit
                     ' Limits are kept in °C because readings are compared in °C and the labels
                     ' convert to °F for display, so settings entered in °F are converted here.
                     MinTemperature = Meter.THM_DATA.TEMPERATURE_DATA.ToCelsius(My.Settings.LogGraph_MinTemperature)
@@ -762,7 +762,7 @@ Public Class ThmDataForm
         Dim strColumnName As String
 
         '---------------- Item ----------------
-        If SortedColumn = 0 Then
+        If SortedColumn = LIST_ITEM_INDEX.Item Then
             strColumnName = strSortColumnIndicator & strColumnName_Item
         Else
             strColumnName = strColumnName_Item
@@ -770,7 +770,7 @@ Public Class ThmDataForm
         ThmDataListView.Columns(LIST_ITEM_INDEX.Item).Text = strColumnName
 
         '---------------- Date/Time ----------------
-        If SortedColumn = 1 Then
+        If SortedColumn = LIST_ITEM_INDEX.DateTime Then
             strColumnName = strSortColumnIndicator & strColumnName_DateTime
         Else
             strColumnName = strColumnName_DateTime
@@ -780,9 +780,9 @@ Public Class ThmDataForm
         '---------------- Temperature ----------------
         strColumnName = String.Format("{0},{1}/{2}", _
                                         strColumnName_Temperature, _
-                                        RemoteControl.strTemperatureUNIT(0), _
-                                        RemoteControl.strTemperatureUNIT(1))
-        If SortedColumn = 2 Then
+                                        RemoteControl.strTemperatureUnit_Celsius, _
+                                        RemoteControl.strTemperatureUnit_Fahrenheit)
+        If SortedColumn = LIST_ITEM_INDEX.Temperature Then
             strColumnName = strSortColumnIndicator & strColumnName
         End If
         ThmDataListView.Columns(LIST_ITEM_INDEX.Temperature).Text = strColumnName
@@ -790,8 +790,8 @@ Public Class ThmDataForm
         '---------------- Humidity ----------------
         strColumnName = String.Format("{0},{1}", _
                                         strColumnName_Humidity, _
-                                        "%RH")
-        If SortedColumn = 3 Then
+                                        RemoteControl.strHumidityUnit)
+        If SortedColumn = LIST_ITEM_INDEX.Humidity Then
             strColumnName = strSortColumnIndicator & strColumnName
         End If
         ThmDataListView.Columns(LIST_ITEM_INDEX.Humidity).Text = strColumnName
@@ -799,9 +799,9 @@ Public Class ThmDataForm
         '---------------- Wet Bulb Temperature ----------------
         strColumnName = String.Format("{0},{1}/{2}", _
                                         strColumnName_WetBulbTemperature, _
-                                        RemoteControl.strTemperatureUNIT(0), _
-                                        RemoteControl.strTemperatureUNIT(1))
-        If SortedColumn = 4 Then
+                                        RemoteControl.strTemperatureUnit_Celsius, _
+                                        RemoteControl.strTemperatureUnit_Fahrenheit)
+        If SortedColumn = LIST_ITEM_INDEX.WetBulbTemperature Then
             strColumnName = strSortColumnIndicator & strColumnName
         End If
         ThmDataListView.Columns(LIST_ITEM_INDEX.WetBulbTemperature).Text = strColumnName
@@ -809,9 +809,9 @@ Public Class ThmDataForm
         '---------------- Dew Point Temperature ----------------
         strColumnName = String.Format("{0},{1}/{2}", _
                                         strColumnName_DewPointTemperature, _
-                                        RemoteControl.strTemperatureUNIT(0), _
-                                        RemoteControl.strTemperatureUNIT(1))
-        If SortedColumn = 5 Then
+                                        RemoteControl.strTemperatureUnit_Celsius, _
+                                        RemoteControl.strTemperatureUnit_Fahrenheit)
+        If SortedColumn = LIST_ITEM_INDEX.DewPointTemperature Then
             strColumnName = strSortColumnIndicator & strColumnName
         End If
         ThmDataListView.Columns(LIST_ITEM_INDEX.DewPointTemperature).Text = strColumnName
@@ -847,9 +847,9 @@ Public Class ThmDataForm
 
             ' Compare the two items.
             Select Case col
-                Case 0  ' Item
+                Case LIST_ITEM_INDEX.Item
                     compareResult = CType(item1Text, Single) - CType(item2Text, Single)
-                Case 1  ' Date/Time
+                Case LIST_ITEM_INDEX.DateTime
                     ' Date/Time text is parsed with the current culture.
                     Return Date.Compare(CType(item1Text, Date), CType(item2Text, Date))
                 Case Else
@@ -866,7 +866,7 @@ Public Class ThmDataForm
                     ElseIf item2Text.StartsWith("-OL") Then
                         Return 1
                     Else
-                        If col = 3 Then
+                        If col = LIST_ITEM_INDEX.Humidity Then
                             compareResult = CType(item1Text, Single) - CType(item2Text, Single)
                         Else
                             ' Only the number before the first "/" is compared. Humidity at column
