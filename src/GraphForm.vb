@@ -114,7 +114,7 @@ Public Class GraphForm
 
         ' The margin is 1/12 of the height, kept above and below the plotted range. For example, a
         ' height of 240 gives a margin of 20, mMaxY = 20 and mMinY = 220.
-        Dim Margin As Integer = CInt(Me.mGraphHeight * 0.08333333333333334)
+        Dim Margin As Integer = CInt(Me.mGraphHeight / 12)
         Me.mMinY = Me.mGraphHeight - Margin
         Me.mMaxY = Margin
 

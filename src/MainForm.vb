@@ -457,24 +457,24 @@ Public Class MainForm
     '[AUTO PORT]
     Public Sub StartAutoPort()
         ' Handlers are added before _Start so that the Start event reaches the form.
-        g_AutoPort_AddHandlers()
+        AutoPort_AddHandlers()
 
         AutoPort._Start("")
     End Sub
 
-    Public Sub g_AutoPort_AddHandlers()
+    Public Sub AutoPort_AddHandlers()
         ' Off first, so each handler is attached once however often Connect is clicked.
-        g_AutoPort_RemoveHandlers()
-        AddHandler Me.AutoPort.Start, AddressOf g_AutoPort_Start
-        AddHandler Me.AutoPort.Complete, AddressOf g_AutoPort_Complete
+        AutoPort_RemoveHandlers()
+        AddHandler Me.AutoPort.Start, AddressOf AutoPort_Start
+        AddHandler Me.AutoPort.Complete, AddressOf AutoPort_Complete
     End Sub
 
-    Public Sub g_AutoPort_RemoveHandlers()
-        RemoveHandler Me.AutoPort.Start, AddressOf g_AutoPort_Start
-        RemoveHandler Me.AutoPort.Complete, AddressOf g_AutoPort_Complete
+    Public Sub AutoPort_RemoveHandlers()
+        RemoveHandler Me.AutoPort.Start, AddressOf AutoPort_Start
+        RemoveHandler Me.AutoPort.Complete, AddressOf AutoPort_Complete
     End Sub
 
-    Private Sub g_AutoPort_Start(ByVal objAutoPort As AUTO_PORT)
+    Private Sub AutoPort_Start(ByVal objAutoPort As AUTO_PORT)
         Me.Cursor = Cursors.WaitCursor
 
         CheckToolsBAR_ALL()
@@ -482,7 +482,7 @@ Public Class MainForm
         ShowStatusBAR_Message("Detecting port...")
     End Sub
 
-    Private Sub g_AutoPort_Complete(ByVal objAutoPort As AUTO_PORT)
+    Private Sub AutoPort_Complete(ByVal objAutoPort As AUTO_PORT)
         Me.Cursor = Cursors.Default
 
         CheckToolsBAR_ALL()

@@ -102,7 +102,7 @@ Public Class ThmDataForm
         VerticalOffset = (ThmDataGraphPictureBox.Height - ThmDataGraphPictureBox.ClientSize.Height) / 2
 
         ' Calculate the MaxY and MinY
-        MarginY = GraphHeight * 0.08333333333333334
+        MarginY = GraphHeight / 12
         MinY = GraphHeight - MarginY
         MaxY = MarginY
 
